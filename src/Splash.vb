@@ -75,9 +75,10 @@ Public Class Splash
                 Progress.Enabled = False
                 Main.Show()
                 Cursor = Cursors.Default
-                Me.Visible = False
                 Opacity = 0
                 ShowInTaskbar = False
+                ' Hidden after ShowInTaskbar, whose new window handle Mono would show again.
+                Me.Visible = False
                 StartPosition = FormStartPosition.CenterParent
                 Drag.Visible = True
                 ProgressBar1.Value = 0
@@ -995,7 +996,7 @@ Public Class Splash
         ' Runs on a worker thread. The 5000 ms timeout bounds the wait; the result is read in
         ' TestInet_RunWorkerCompleted.
         If My.Computer.Network.IsAvailable = True Then
-            If My.Computer.Network.Ping("74.125.235.56", 5000) = True Then
+            If My.Computer.Network.Ping(My.Settings.PingAddress, 5000) = True Then
                 InternetAvailable = True
             Else
                 Progress.Enabled = False

@@ -42,6 +42,42 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>
+        ''' Address that the startup internet test pings (Splash.TestInet_DoWork).
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("74.125.235.56")> _
+        Public ReadOnly Property PingAddress() As String
+            Get
+                Return CType(Me("PingAddress"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public Property UserID() As String
+            Get
+                Return CType(Me("UserID"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("UserID") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public Property APIkey() As String
+            Get
+                Return CType(Me("APIkey"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("APIkey") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
