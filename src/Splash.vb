@@ -206,7 +206,7 @@ Public Class Splash
                     For Each foundFile As String In My.Computer.FileSystem.GetFiles(
                     Application.StartupPath & "\Languages",
                     Microsoft.VisualBasic.FileIO.SearchOption.SearchTopLevelOnly)
-                        LanguageList = LanguageList + vbNewLine + foundFile
+                        LanguageList = LanguageList + vbNewLine + IO.Path.GetFileName(foundFile)
                     Next
 
                     ' Turns the file list into one language name per line. Example with A.xml and

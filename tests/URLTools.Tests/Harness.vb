@@ -1,0 +1,158 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs every test of this assembly, or the one named on the command line, through NUnit's own
+''' runner, and ends with the line "N passed, N failed".
+''' </summary>
+Module Program
+    ' NUnit captures Console while a test runs, so the report goes to the process's own output.
+    Dim Report As TextWriter = Console.Out
+
+    Class Listener
+        Implements NUnit.Framework.Interfaces.ITestListener
+        Public Sub TestStarted(ByVal test As NUnit.Framework.Interfaces.ITest) Implements NUnit.Framework.Interfaces.ITestListener.TestStarted
+        End Sub
+        Public Sub TestFinished(ByVal result As NUnit.Framework.Interfaces.ITestResult) Implements NUnit.Framework.Interfaces.ITestListener.TestFinished
+            If Not result.HasChildren OrElse (result.ResultState.Status = NUnit.Framework.Interfaces.TestStatus.Failed AndAlso
+                                              result.ResultState.Site <> NUnit.Framework.Interfaces.FailureSite.Child) Then
+                Report.WriteLine(result.ResultState.ToString() & " " & result.FullName & " " & result.Message & " " & result.StackTrace)
+            End If
+        End Sub
+        Public Sub TestOutput(ByVal output As NUnit.Framework.Interfaces.TestOutput) Implements NUnit.Framework.Interfaces.ITestListener.TestOutput
+            Report.Write(output.Text)
+        End Sub
+        Public Sub SendMessage(ByVal message As NUnit.Framework.Interfaces.TestMessage) Implements NUnit.Framework.Interfaces.ITestListener.SendMessage
+        End Sub
+    End Class
+
+    Function Main(ByVal args() As String) As Integer
+        Dim runner As New NUnit.Framework.Api.NUnitTestAssemblyRunner(New NUnit.Framework.Api.DefaultTestAssemblyBuilder())
+        runner.Load(GetType(Program).Assembly, New Dictionary(Of String, Object)())
+        Dim filter = If(args.Length = 0, NUnit.Framework.Internal.TestFilter.Empty,
+                        NUnit.Framework.Internal.TestFilter.FromXml("<filter><test>" & args(0) & "</test></filter>"))
+        Dim result = runner.Run(New Listener(), filter)
+        Console.WriteLine(result.PassCount & " passed, " & result.FailCount & " failed")
+        Return If(result.FailCount = 0 AndAlso result.PassCount > 0, 0, 1)
+    End Function
+End Module
+
+''' <summary>
+''' Starts the stand-in service and update server for the whole run, on the port that http_proxy
+''' names, with its data folder (version.txt, maintenance) in StubData.
+''' </summary>
+<SetUpFixture>
+Public Class Harness
+    Public Shared StubData As String = Path.Combine(Path.GetTempPath(), "urltools-stub")
+    Public Shared Folder As String = AppDomain.CurrentDomain.BaseDirectory
+    Shared Server As Process
+
+    <OneTimeSetUp>
+    Public Sub StartServer()
+        Directory.CreateDirectory(StubData)
+        Dim port As Integer = New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port
+        Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Folder, "../../stubs/bin/StubServer.exe") &
+                                                    """ " & port & " """ & StubData & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Server.StandardOutput.ReadLine()
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub StopServer()
+        Server.Kill()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the program's exe in a child process with these arguments, in a copy of the program
+    ''' folder, and returns that process; the caller waits for it or ends it.
+    ''' </summary>
+    Public Shared Function StartExe(ByVal copy As String, ByVal arguments As String, Optional ByVal prefix As String = "") As Process
+        If Not Directory.Exists(copy) Then
+            Directory.CreateDirectory(copy)
+            For Each file As String In {"URLTools.exe", "URLTools.exe.config", "DotNetZip.dll", "Newtonsoft.Json.dll", "QRCoder.dll"}
+                IO.File.Copy(Path.Combine(Folder, file), Path.Combine(copy, file))
+            Next
+            Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(Path.Combine(Folder, "Languages"), Path.Combine(copy, "Languages"))
+            IO.File.WriteAllText(Path.Combine(copy, "URLTools.exe.config"), IO.File.ReadAllText(Path.Combine(copy, "URLTools.exe.config")).Replace("74.125.235.56", "127.0.0.1"))
+        End If
+        Dim start As New ProcessStartInfo("bash", "-c ""cd '" & copy & "' && exec " & prefix & " mono URLTools.exe " & arguments & """") With {.UseShellExecute = False}
+        start.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(start)
+    End Function
+End Class
+
+''' <summary>
+''' One start of the program in this process, as its own Main starts it: My.Application.Run on a
+''' new STA thread, which has its own My.Forms.
+''' </summary>
+Friend Class Running
+    Friend Forms As URL_Tools.My.MyProject.MyForms
+    Dim UIThread As Thread
+    Dim Anchor As Control
+
+    Public Shared Function Start(Optional ByVal keepSettings As Boolean = False) As Running
+        If Not keepSettings Then File.Delete(Path.Combine(Harness.Folder, "settings.xml"))
+        Dim program As New Running()
+        Dim ready As New ManualResetEvent(False)
+        program.UIThread = New Thread(Sub()
+                                        program.Forms = URL_Tools.My.MyProject.Forms
+                                        program.Anchor = New Control()
+                                        program.Anchor.CreateControl()
+                                        ready.Set()
+                                        URL_Tools.My.MyProject.Application.Run(New String() {})
+                                    End Sub)
+        program.UIThread.SetApartmentState(ApartmentState.STA)
+        program.UIThread.IsBackground = True
+        program.UIThread.Start()
+        ready.WaitOne()
+        Return program
+    End Function
+
+    ''' <summary>Runs this on the program's UI thread and returns its value.</summary>
+    Public Function UI(Of T)(ByVal work As Func(Of T)) As T
+        Return CType(Anchor.Invoke(work), T)
+    End Function
+
+    Public Sub UI(ByVal work As Action)
+        Anchor.Invoke(work)
+    End Sub
+
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
+        Dim limit As Date = Date.Now.AddSeconds(seconds)
+        Do Until UI(condition)
+            If Date.Now > limit Then Assert.Fail("Timed out waiting")
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>Starts the program and waits for Main, after the splash has handed over.</summary>
+    Public Shared Function StartToMain(Optional ByVal keepSettings As Boolean = False) As Running
+        Dim program As Running = Start(keepSettings)
+        program.WaitFor(Function() program.Forms.Main.Visible AndAlso Not program.Forms.Splash.Visible)
+        Return program
+    End Function
+
+    ''' <summary>
+    ''' Waits for a message box, presses the button that gives this answer as a user would, and
+    ''' returns its title and text, one a line.
+    ''' </summary>
+    Public Function AnswerMessage(ByVal answer As DialogResult) As String
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                    Return box IsNot Nothing
+                End Function)
+        Return UI(Function()
+                      Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+                      Dim text As String = box.GetType().GetField("msgbox_text", flags).GetValue(box)
+                      Dim buttons As Button() = box.GetType().GetField("buttons", flags).GetValue(box)
+                      buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = answer).PerformClick()
+                      Return box.Text & vbLf & text
+                  End Function)
+    End Function
+
+    ''' <summary>Closes Main as its Close button does and waits for the program to end.</summary>
+    Public Sub Close()
+        UI(Sub() Forms.Main.Button1.PerformClick())
+        Assert.That(UIThread.Join(30000), "the program did not end")
+    End Sub
+End Class

@@ -1,0 +1,24 @@
+Imports System.Xml
+
+Public Class StartupTests
+    <Test>
+    Public Sub FirstStartWritesDefaultSettingsAndHandsOverToMain()
+        Dim program As Running = Running.StartToMain()
+        Dim settings As New XmlDocument()
+        settings.Load(Path.Combine(Harness.Folder, "settings.xml"))
+        Dim values As String = String.Join(",", settings.DocumentElement.ChildNodes.Cast(Of XmlNode).Select(Function(n) n.Name & "=" & n.InnerText))
+        Assert.AreEqual("AppName=Quanotro URL Tools,ShortAppName=SURLT,SURLT.SaveAPIID=False,SURLT.AutoCheckUpdate=True," &
+                        "SURLT.HideAPIkey=True,SURLT.UseSplash=True,SURLT.AlwaysOnTop=True,SURLT.UseNumbering=True," &
+                        "SURLT.Language=English,SURLT.Private.IsPortable=False", values)
+        Dim main As URL_Tools.Main = program.Forms.Main
+        program.UI(Sub()
+                       Assert.AreEqual("Service:", main.Label1.Text)
+                       Assert.AreEqual("Choose a service", main.ComboBox1.Text)
+                       Assert.AreEqual({"is.gd", "bit.ly", "tr.im"}, main.ComboBox1.Items.Cast(Of String).ToArray())
+                       Assert.AreEqual("About Quanotro URL Tools", program.Forms.Splash.Text)
+                       Assert.AreEqual({"English"}, program.Forms.Settings.LanguageList.Items.Cast(Of String).ToArray())
+                       Assert.IsFalse(main.ProcessButton.Enabled)
+                   End Sub)
+        program.Close()
+    End Sub
+End Class
