@@ -54,6 +54,7 @@ Public Class Harness
         Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Folder, "../../stubs/bin/StubServer.exe") &
                                                     """ " & port & " """ & StubData & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Server.StandardOutput.ReadLine()
+        Server.StandardOutput.ReadToEndAsync()
     End Sub
 
     <OneTimeTearDown>
@@ -116,6 +117,11 @@ Friend Class Running
         Anchor.Invoke(work)
     End Sub
 
+    ''' <summary>Starts this on the UI thread without waiting, for work that opens a modal window.</summary>
+    Public Sub Later(ByVal work As Action)
+        Anchor.BeginInvoke(work)
+    End Sub
+
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
         Dim limit As Date = Date.Now.AddSeconds(seconds)
         Do Until UI(condition)
@@ -145,7 +151,7 @@ Friend Class Running
                       Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
                       Dim text As String = box.GetType().GetField("msgbox_text", flags).GetValue(box)
                       Dim buttons As Button() = box.GetType().GetField("buttons", flags).GetValue(box)
-                      buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = answer).PerformClick()
+                      buttons.First(Function(b) b IsNot Nothing AndAlso b.Text = answer.ToString()).PerformClick()
                       Return box.Text & vbLf & text
                   End Function)
     End Function
@@ -153,6 +159,6 @@ Friend Class Running
     ''' <summary>Closes Main as its Close button does and waits for the program to end.</summary>
     Public Sub Close()
         UI(Sub() Forms.Main.Button1.PerformClick())
-        Assert.That(UIThread.Join(30000), "the program did not end")
+        Assert.That(UIThread.Join(30000), "the program did not end: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & f.Visible & ":" & f.Text)))
     End Sub
 End Class
