@@ -2,8 +2,9 @@ Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
-''' Runs every test of this assembly, or the one named on the command line, through NUnit's own
-''' runner, and ends with the line "N passed, N failed".
+''' Runs each test of this assembly (or each whose name holds the argument) in a process of its
+''' own, since Mono's X drawing can hang when one process starts the program again and again,
+''' and ends with the line "N passed, N failed". The stand-in server runs for the whole run.
 ''' </summary>
 Module Program
     ' NUnit captures Console while a test runs, so the report goes to the process's own output.
@@ -14,8 +15,7 @@ Module Program
         Public Sub TestStarted(ByVal test As NUnit.Framework.Interfaces.ITest) Implements NUnit.Framework.Interfaces.ITestListener.TestStarted
         End Sub
         Public Sub TestFinished(ByVal result As NUnit.Framework.Interfaces.ITestResult) Implements NUnit.Framework.Interfaces.ITestListener.TestFinished
-            If Not result.HasChildren OrElse (result.ResultState.Status = NUnit.Framework.Interfaces.TestStatus.Failed AndAlso
-                                              result.ResultState.Site <> NUnit.Framework.Interfaces.FailureSite.Child) Then
+            If Not result.HasChildren Then
                 Report.WriteLine(result.ResultState.ToString() & " " & result.FullName & " " & result.Message & " " & result.StackTrace)
             End If
         End Sub
@@ -27,40 +27,37 @@ Module Program
     End Class
 
     Function Main(ByVal args() As String) As Integer
-        Dim runner As New NUnit.Framework.Api.NUnitTestAssemblyRunner(New NUnit.Framework.Api.DefaultTestAssemblyBuilder())
-        runner.Load(GetType(Program).Assembly, New Dictionary(Of String, Object)())
-        Dim filter = If(args.Length = 0, NUnit.Framework.Internal.TestFilter.Empty,
-                        NUnit.Framework.Internal.TestFilter.FromXml("<filter><test>" & args(0) & "</test></filter>"))
-        Dim result = runner.Run(New Listener(), filter)
-        Console.WriteLine(result.PassCount & " passed, " & result.FailCount & " failed")
-        Return If(result.FailCount = 0 AndAlso result.PassCount > 0, 0, 1)
+        If args.Length = 2 AndAlso args(0) = "--one" Then
+            Dim runner As New NUnit.Framework.Api.NUnitTestAssemblyRunner(New NUnit.Framework.Api.DefaultTestAssemblyBuilder())
+            runner.Load(GetType(Program).Assembly, New Dictionary(Of String, Object)())
+            Dim result = runner.Run(New Listener(), NUnit.Framework.Internal.TestFilter.FromXml("<filter><test>" & args(1) & "</test></filter>"))
+            Return If(result.FailCount = 0 AndAlso result.PassCount = 1, 0, 1)
+        End If
+        Directory.CreateDirectory(Harness.StubData)
+        Dim port As Integer = New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port
+        Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Harness.Folder, "../../stubs/bin/StubServer.exe") &
+                                                                  """ " & port & " """ & Harness.StubData & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        server.StandardOutput.ReadLine()
+        server.StandardOutput.ReadToEndAsync()
+        Dim passed, failed As Integer
+        For Each test As Reflection.MethodInfo In GetType(Program).Assembly.GetTypes().SelectMany(Function(t) t.GetMethods()).Where(Function(m) m.IsDefined(GetType(TestAttribute), False))
+            Dim name As String = test.DeclaringType.FullName & "." & test.Name
+            If args.Length > 0 AndAlso Not name.Contains(args(0)) Then Continue For
+            Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(Program).Assembly.Location & """ --one " & name) With {.UseShellExecute = False})
+            If Not child.WaitForExit(180000) Then child.Kill()
+            child.WaitForExit()
+            If child.ExitCode = 0 Then passed += 1 Else failed += 1
+        Next
+        server.Kill()
+        Console.WriteLine(passed & " passed, " & failed & " failed")
+        Return If(failed = 0 AndAlso passed > 0, 0, 1)
     End Function
 End Module
 
-''' <summary>
-''' Starts the stand-in service and update server for the whole run, on the port that http_proxy
-''' names, with its data folder (version.txt, maintenance) in StubData.
-''' </summary>
-<SetUpFixture>
+''' <summary>Where the program and the stand-in server keep their files in this run.</summary>
 Public Class Harness
     Public Shared StubData As String = Path.Combine(Path.GetTempPath(), "urltools-stub")
     Public Shared Folder As String = AppDomain.CurrentDomain.BaseDirectory
-    Shared Server As Process
-
-    <OneTimeSetUp>
-    Public Sub StartServer()
-        Directory.CreateDirectory(StubData)
-        Dim port As Integer = New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port
-        Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Folder, "../../stubs/bin/StubServer.exe") &
-                                                    """ " & port & " """ & StubData & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Server.StandardOutput.ReadLine()
-        Server.StandardOutput.ReadToEndAsync()
-    End Sub
-
-    <OneTimeTearDown>
-    Public Sub StopServer()
-        Server.Kill()
-    End Sub
 
     ''' <summary>
     ''' Runs the program's exe in a child process with these arguments, in a copy of the program
