@@ -72,7 +72,7 @@ Public Class Main
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Splash.FadeIn.Enabled = True
-        Splash.ShowDialog(Me)
+        Splash.Show(Me)
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
