@@ -62,6 +62,8 @@ Public Class DownloadUpdate
                 StatusText.Text = "Waiting from server......"
                 WC.DownloadFileAsync(New Uri(URLcommand), TempFolder & "update.zip")
             ElseIf Steps = 1 Then
+                ' Mono's DownloadFile does not create the folder, which the old copy wiped on exit.
+                My.Computer.FileSystem.CreateDirectory(TempFolder)
                 My.Computer.Network.DownloadFile( _
                     "http://updates.example/other/surlt/URLdownload.txt", _
                     TempFolder & "URLdownload.txt", _

@@ -108,7 +108,7 @@ Public Class Settings
                 My.Computer.FileSystem.CopyFile(Application.ExecutablePath, Application.StartupPath & "\updater.exe", True)
                 Dim Updater As ProcessStartInfo = New ProcessStartInfo()
                 Updater.Arguments = "-update"
-                Updater.FileName = Application.StartupPath & "\updater.exe"
+                Updater.FileName = Application.StartupPath & "/updater.exe"
                 Updater.UseShellExecute = True
                 ' With UseShellExecute, "runas" asks for elevation. If the user declines, a
                 ' Win32Exception is raised and ignored without a message.

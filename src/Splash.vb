@@ -815,7 +815,7 @@ Public Class Splash
                             My.Computer.FileSystem.CopyFile(Application.ExecutablePath, Application.StartupPath & "\updater.exe", True)
                             Dim startInfo As New ProcessStartInfo()
                             startInfo.Arguments = "-update"
-                            startInfo.FileName = Application.StartupPath & "\updater.exe"
+                            startInfo.FileName = Application.StartupPath & "/updater.exe"
                             startInfo.UseShellExecute = True
                             startInfo.Verb = "runas"
 

@@ -76,6 +76,16 @@ Public Class Harness
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Return Process.Start(start)
     End Function
+
+    ''' <summary>Clicks, as a user does, the X window whose name (a control's text) starts so.</summary>
+    Public Shared Sub Click(ByVal name As String, ByVal x As Integer, ByVal y As Integer)
+        Dim find As Process = Process.Start(New ProcessStartInfo("bash", "-c ""timeout 60 xdotool search --sync --onlyvisible --name '^" & name & "' | head -1""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim window As String = find.StandardOutput.ReadToEnd().Trim()
+        Assert.IsNotEmpty(window, "no window " & name)
+        ' Lets a sliding or fading window come to rest first.
+        Threading.Thread.Sleep(2000)
+        Process.Start("xdotool", "mousemove --window " & window & " " & x & " " & y & " click 1").WaitForExit()
+    End Sub
 End Class
 
 ''' <summary>

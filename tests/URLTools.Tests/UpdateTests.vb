@@ -1,0 +1,46 @@
+''' <summary>
+''' The update check at start, the updater, single instance and shutdown, through the program's exe
+''' in a copy of its folder, clicked as a user does.
+''' </summary>
+Public Class UpdateTests
+    Dim Copy As String = Path.Combine(Path.GetTempPath(), "urltools-copy")
+    Dim Version As String = Path.Combine(Harness.StubData, "version.txt")
+
+    <SetUp>
+    Public Sub FreshCopy()
+        If Directory.Exists(Copy) Then Directory.Delete(Copy, True)
+        File.WriteAllText(Version, "9.9.9")
+    End Sub
+
+    <TearDown>
+    Public Sub NoNewVersion()
+        File.Delete(Version)
+        Process.Start("pkill", "-f ""URLTools.exe|updater.exe""").WaitForExit()
+    End Sub
+
+    <Test>
+    Public Sub UpdateLinkStartsTheUpdaterWhichInstallsTheUpdate()
+        Dim program As Process = Harness.StartExe(Copy, "")
+        Harness.Click("A new version is available", 180, 8)
+        Assert.IsTrue(program.WaitForExit(30000))
+        Dim record As String = Path.Combine(Copy, "setup-ran.txt")
+        Dim limit As Date = Date.Now.AddSeconds(60)
+        Do Until File.Exists(record) OrElse Date.Now > limit
+            Threading.Thread.Sleep(500)
+        Loop
+        Assert.AreEqual("-update", File.ReadAllText(record).Trim())
+        Assert.IsTrue(File.Exists(Path.Combine(Copy, "updater.exe")))
+    End Sub
+
+
+    <Test>
+    Public Sub IgnoreResumesLoadingAndASecondStartEndsItself()
+        Dim program As Process = Harness.StartExe(Copy, "")
+        Harness.Click("Ignore", 10, 8)
+        Harness.Click("Choose a service", 5, 5)
+        Dim second As Process = Harness.StartExe(Copy, "")
+        Assert.IsTrue(second.WaitForExit(30000))
+        Assert.AreEqual(0, second.ExitCode)
+        Assert.IsFalse(program.HasExited)
+    End Sub
+End Class
