@@ -21,4 +21,13 @@ Public Class StartupTests
                    End Sub)
         program.Close()
     End Sub
+
+    <Test>
+    Public Sub ShutdownWipesTheTempFolder()
+        Dim temp As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Temp/Quanotro/URL Tools")
+        Dim program As Running = Running.StartToMain()
+        Assert.IsTrue(File.Exists(Path.Combine(temp, "Languages.txt")))
+        program.Close()
+        Assert.IsFalse(Directory.Exists(temp))
+    End Sub
 End Class
