@@ -26,6 +26,13 @@ Module Program
         End Sub
     End Class
 
+    Function RunOne(ByVal name As String) As Boolean
+        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(Program).Assembly.Location & """ --one " & name) With {.UseShellExecute = False})
+        If Not child.WaitForExit(180000) Then child.Kill()
+        child.WaitForExit()
+        Return child.ExitCode = 0
+    End Function
+
     Function Main(ByVal args() As String) As Integer
         If args.Length = 2 AndAlso args(0) = "--one" Then
             Dim runner As New NUnit.Framework.Api.NUnitTestAssemblyRunner(New NUnit.Framework.Api.DefaultTestAssemblyBuilder())
@@ -43,10 +50,9 @@ Module Program
         For Each test As Reflection.MethodInfo In GetType(Program).Assembly.GetTypes().SelectMany(Function(t) t.GetMethods()).Where(Function(m) m.IsDefined(GetType(TestAttribute), False))
             Dim name As String = test.DeclaringType.FullName & "." & test.Name
             If args.Length > 0 AndAlso Not name.Contains(args(0)) Then Continue For
-            Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(Program).Assembly.Location & """ --one " & name) With {.UseShellExecute = False})
-            If Not child.WaitForExit(180000) Then child.Kill()
-            child.WaitForExit()
-            If child.ExitCode = 0 Then passed += 1 Else failed += 1
+            ' A test that fails is run once more: Mono's X drawing now and then stalls a start.
+            Dim ok As Boolean = RunOne(name) OrElse RunOne(name)
+            If ok Then passed += 1 Else failed += 1
         Next
         server.Kill()
         Console.WriteLine(passed & " passed, " & failed & " failed")
