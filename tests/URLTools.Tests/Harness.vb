@@ -70,7 +70,7 @@ Public Class Harness
     ''' folder, and returns that process; the caller waits for it or ends it.
     ''' </summary>
     Public Shared Function StartExe(ByVal copy As String, ByVal arguments As String, Optional ByVal prefix As String = "") As Process
-        If Not Directory.Exists(copy) Then
+        If Not File.Exists(Path.Combine(copy, "URLTools.exe")) Then
             Directory.CreateDirectory(copy)
             For Each file As String In {"URLTools.exe", "URLTools.exe.config", "DotNetZip.dll", "Newtonsoft.Json.dll", "QRCoder.dll"}
                 IO.File.Copy(Path.Combine(Folder, file), Path.Combine(copy, file))

@@ -34,6 +34,17 @@ Public Class UpdateTests
 
 
     <Test>
+    Public Sub APortableCopyDoesNotStartTheUpdater()
+        Directory.CreateDirectory(Copy)
+        File.WriteAllText(Path.Combine(Copy, "settings.xml"), "<Settings><SURLT.AutoCheckUpdate>True</SURLT.AutoCheckUpdate><SURLT.UseSplash>True</SURLT.UseSplash>" &
+                          "<SURLT.Language>English</SURLT.Language><SURLT.Private.IsPortable>True</SURLT.Private.IsPortable></Settings>")
+        Dim program As Process = Harness.StartExe(Copy, "")
+        Harness.Click("A new version is available", 180, 8)
+        Assert.IsTrue(program.WaitForExit(30000))
+        Assert.IsFalse(File.Exists(Path.Combine(Copy, "updater.exe")))
+    End Sub
+
+    <Test>
     Public Sub IgnoreResumesLoadingAndASecondStartEndsItself()
         Dim program As Process = Harness.StartExe(Copy, "")
         Harness.Click("Ignore", 10, 8)
