@@ -160,13 +160,15 @@ Friend Class Running
                     box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
                     Return box IsNot Nothing
                 End Function)
-        Return UI(Function()
-                      Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-                      Dim text As String = box.GetType().GetField("msgbox_text", flags).GetValue(box)
-                      Dim buttons As Button() = box.GetType().GetField("buttons", flags).GetValue(box)
-                      buttons.First(Function(b) b IsNot Nothing AndAlso b.Text = answer.ToString()).PerformClick()
-                      Return box.Text & vbLf & text
-                  End Function)
+        Dim shown As String = UI(Function()
+                                     Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+                                     Dim text As String = box.GetType().GetField("msgbox_text", flags).GetValue(box)
+                                     Dim buttons As Button() = box.GetType().GetField("buttons", flags).GetValue(box)
+                                     buttons.First(Function(b) b IsNot Nothing AndAlso b.Text = answer.ToString()).PerformClick()
+                                     Return box.Text & vbLf & text
+                                 End Function)
+        WaitFor(Function() Not Application.OpenForms.Cast(Of Form).Contains(box))
+        Return shown
     End Function
 
     ''' <summary>Closes Main as its Close button does and waits for the program to end.</summary>

@@ -148,8 +148,9 @@ Public Class ShortenTests
         Process(1, "example.com/x", userID:="demo", key:="wrong")
         Assert.AreEqual("Error" & vbLf & "The service refused the address." & vbNewLine & vbNewLine & "Details: INVALID_APIKEY",
                         Program.AnswerMessage(DialogResult.OK))
-        Shorten(0, "example.com/alias", "takenalias")
-        Process(0, "example.com/other", "takenalias")
+        Dim taken As String = "taken" & Guid.NewGuid().ToString("N").Substring(0, 10)
+        Shorten(0, "example.com/alias", taken)
+        Process(0, "example.com/other", taken)
         StringAssert.EndsWith("Details: The shortened URL you picked already exists, please choose another.", Program.AnswerMessage(DialogResult.OK))
         Process(2, "example.com/y", userID:="demo", key:="wrong")
         StringAssert.EndsWith("Details: Invalid username or password.", Program.AnswerMessage(DialogResult.OK))
