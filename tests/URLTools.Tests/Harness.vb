@@ -177,3 +177,20 @@ Friend Class Running
         Assert.That(UIThread.Join(30000), "the program did not end: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & f.Visible & ":" & f.Text)))
     End Sub
 End Class
+
+''' <summary>Tests of Main: each starts the program to Main and closes it with Main's Close button.</summary>
+Public MustInherit Class MainWindowTests
+    Friend Program As Running
+    Friend Main As URL_Tools.Main
+
+    <SetUp>
+    Public Sub StartProgram()
+        Program = Running.StartToMain()
+        Main = Program.Forms.Main
+    End Sub
+
+    <TearDown>
+    Public Sub CloseProgram()
+        Program.Close()
+    End Sub
+End Class

@@ -4,19 +4,7 @@ Imports System.Reflection
 ''' Main's other jobs: copy, QR code, Settings and About over Main, the saved account, April Fool.
 ''' </summary>
 Public Class MainTests
-    Dim Program As Running
-    Dim Main As URL_Tools.Main
-
-    <SetUp>
-    Public Sub StartProgram()
-        Program = Running.StartToMain()
-        Main = Program.Forms.Main
-    End Sub
-
-    <TearDown>
-    Public Sub CloseProgram()
-        Program.Close()
-    End Sub
+    Inherits MainWindowTests
 
     <Test>
     Public Sub CopyPutsTheResultOnTheClipboard()

@@ -6,19 +6,11 @@ Imports System.Text.RegularExpressions
 ''' press ProcessButton.
 ''' </summary>
 Public Class ShortenTests
-    Dim Program As Running
-    Dim Main As URL_Tools.Main
-
-    <SetUp>
-    Public Sub StartProgram()
-        Program = Running.StartToMain()
-        Main = Program.Forms.Main
-    End Sub
+    Inherits MainWindowTests
 
     <TearDown>
-    Public Sub CloseProgram()
+    Public Sub EndMaintenance()
         File.Delete(Path.Combine(Harness.StubData, "maintenance"))
-        Program.Close()
     End Sub
 
     ''' <summary>Fills Main's fields for this service and presses ProcessButton.</summary>
