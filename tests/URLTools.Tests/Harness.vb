@@ -156,8 +156,10 @@ Friend Class Running
     ''' </summary>
     Public Function AnswerMessage(ByVal answer As DialogResult) As String
         Dim box As Form = Nothing
+        Dim depth As Integer
         WaitFor(Function()
                     box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                    depth = LoopDepth()
                     Return box IsNot Nothing
                 End Function)
         Dim shown As String = UI(Function()
@@ -167,8 +169,14 @@ Friend Class Running
                                      buttons.First(Function(b) b IsNot Nothing AndAlso b.Text = answer.ToString()).PerformClick()
                                      Return box.Text & vbLf & text
                                  End Function)
-        WaitFor(Function() Not Application.OpenForms.Cast(Of Form).Contains(box))
+        ' The box's own loop must have returned, or the next step would run inside it.
+        WaitFor(Function() LoopDepth() < depth)
         Return shown
+    End Function
+
+    ''' <summary>How many message loops the UI thread is in, the program's own and modal ones.</summary>
+    Shared Function LoopDepth() As Integer
+        Return New StackTrace().GetFrames().Count(Function(f) f.GetMethod().Name = "RunLoop")
     End Function
 
     ''' <summary>Closes Main as its Close button does and waits for the program to end.</summary>
