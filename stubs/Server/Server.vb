@@ -3,7 +3,8 @@
 ' through http_proxy, and it answers by path on any host.
 ' Usage: StubServer.exe <port> <data folder>
 ' The data folder holds what a run may set: version.txt (the version the update site offers) and
-' maintenance (while that file exists, every service API answers 503 with an HTML page).
+' maintenance (while that file exists, every service API answers 503 with an HTML page) and slow
+' (while that file exists, the update zip comes a tenth a second, as over a slow line).
 ' accounts.txt beside this program lists the accounts, one "service user key" a line.
 Imports System.Net
 Imports System.Net.Sockets
@@ -23,6 +24,8 @@ Module Server
         Public ContentType As String = "application/json"
         Public Body As Byte()
         Public Location As String
+        ''' <summary>Milliseconds between each tenth of the body; 0 sends it at once.</summary>
+        Public Pause As Integer
     End Class
 
     Sub Main(ByVal args() As String)
@@ -57,7 +60,11 @@ Module Server
                     "Content-Length: " & answer.Body.Length & vbCrLf & "Connection: close" & vbCrLf &
                     If(answer.Location Is Nothing, "", "Location: " & answer.Location & vbCrLf) & vbCrLf
                 stream.Write(Encoding.ASCII.GetBytes(head), 0, head.Length)
-                stream.Write(answer.Body, 0, answer.Body.Length)
+                Dim piece As Integer = If(answer.Pause > 0, answer.Body.Length \ 10 + 1, Math.Max(answer.Body.Length, 1))
+                For offset As Integer = 0 To answer.Body.Length - 1 Step piece
+                    stream.Write(answer.Body, offset, Math.Min(piece, answer.Body.Length - offset))
+                    Threading.Thread.Sleep(answer.Pause)
+                Next
             Catch ex As Exception
                 Console.WriteLine("Failed: " & ex.Message)
             End Try
@@ -94,7 +101,8 @@ Module Server
                 Using zip As New Ionic.Zip.ZipFile(), buffer As New MemoryStream()
                     zip.AddFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Setup.exe"), "")
                     zip.Save(buffer)
-                    Return New Reply With {.Body = buffer.ToArray(), .ContentType = "application/zip"}
+                    Return New Reply With {.Body = buffer.ToArray(), .ContentType = "application/zip",
+                                           .Pause = If(File.Exists(Path.Combine(DataFolder, "slow")), 1000, 0)}
                 End Using
             Case "/other/surlt", "/other/surlt/", "/other/surlt/releasenotes.html"
                 Return Answer("<html><body><h1>Quanotro URL Tools</h1><p>The newest version and its notes.</p>" &

@@ -83,11 +83,17 @@ Public Class Harness
         Return Process.Start(start)
     End Function
 
-    ''' <summary>Clicks, as a user does, the X window whose name (a control's text) starts so.</summary>
-    Public Shared Sub Click(ByVal name As String, ByVal x As Integer, ByVal y As Integer)
+    ''' <summary>Waits up to a minute for a shown X window whose name (a control's text) starts so.</summary>
+    Public Shared Function FindWindow(ByVal name As String) As String
         Dim find As Process = Process.Start(New ProcessStartInfo("bash", "-c ""timeout 60 xdotool search --sync --onlyvisible --name '^" & name & "' | head -1""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim window As String = find.StandardOutput.ReadToEnd().Trim()
         Assert.IsNotEmpty(window, "no window " & name)
+        Return window
+    End Function
+
+    ''' <summary>Clicks, as a user does, the X window whose name (a control's text) starts so.</summary>
+    Public Shared Sub Click(ByVal name As String, ByVal x As Integer, ByVal y As Integer)
+        Dim window As String = FindWindow(name)
         ' Lets a sliding or fading window come to rest first.
         Threading.Thread.Sleep(2000)
         Process.Start("xdotool", "mousemove --window " & window & " " & x & " " & y & " click 1").WaitForExit()

@@ -15,6 +15,7 @@ Public Class UpdateTests
     <TearDown>
     Public Sub NoNewVersion()
         File.Delete(Version)
+        File.Delete(Path.Combine(Harness.StubData, "slow"))
         Process.Start("pkill", "-f ""URLTools.exe|updater.exe""").WaitForExit()
     End Sub
 
@@ -32,6 +33,16 @@ Public Class UpdateTests
         Assert.IsTrue(File.Exists(Path.Combine(Copy, "updater.exe")))
     End Sub
 
+    <Test>
+    Public Sub CancelDuringTheDownloadEndsTheUpdater()
+        File.WriteAllText(Path.Combine(Harness.StubData, "slow"), "")
+        Dim updater As Process = Harness.StartExe(Copy, "-update")
+        Harness.FindWindow("Downloading")
+        Harness.Click("Cancel", 10, 8)
+        Harness.FindWindow("Update canceled!")
+        Assert.IsTrue(updater.WaitForExit(30000))
+        Assert.IsFalse(File.Exists(Path.Combine(Copy, "Setup.exe")))
+    End Sub
 
     <Test>
     Public Sub APortableCopyDoesNotStartTheUpdater()
