@@ -26,8 +26,10 @@ Module Program
         End Sub
     End Class
 
+    ''' <summary>Runs one test in a child process; OfflineTests' in the network namespace where nothing answers.</summary>
     Function RunOne(ByVal name As String) As Boolean
-        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & GetType(Program).Assembly.Location & """ --one " & name) With {.UseShellExecute = False})
+        Dim offline As String = If(name.Contains(".OfflineTests."), "netns exec urltools-offline mono ", "")
+        Dim child As Process = Process.Start(New ProcessStartInfo(If(offline = "", "mono", "ip"), offline & """" & GetType(Program).Assembly.Location & """ --one " & name) With {.UseShellExecute = False})
         If Not child.WaitForExit(180000) Then child.Kill()
         child.WaitForExit()
         Return child.ExitCode = 0
@@ -69,7 +71,7 @@ Public Class Harness
     ''' Runs the program's exe in a child process with these arguments, in a copy of the program
     ''' folder, and returns that process; the caller waits for it or ends it.
     ''' </summary>
-    Public Shared Function StartExe(ByVal copy As String, ByVal arguments As String, Optional ByVal prefix As String = "") As Process
+    Public Shared Function StartExe(ByVal copy As String, ByVal arguments As String) As Process
         If Not File.Exists(Path.Combine(copy, "URLTools.exe")) Then
             Directory.CreateDirectory(copy)
             For Each file As String In {"URLTools.exe", "URLTools.exe.config", "DotNetZip.dll", "Newtonsoft.Json.dll", "QRCoder.dll"}
@@ -78,7 +80,7 @@ Public Class Harness
             Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(Path.Combine(Folder, "Languages"), Path.Combine(copy, "Languages"))
             IO.File.WriteAllText(Path.Combine(copy, "URLTools.exe.config"), IO.File.ReadAllText(Path.Combine(copy, "URLTools.exe.config")).Replace("74.125.235.56", "127.0.0.1"))
         End If
-        Dim start As New ProcessStartInfo("bash", "-c ""cd '" & copy & "' && exec " & prefix & " mono URLTools.exe " & arguments & """") With {.UseShellExecute = False}
+        Dim start As New ProcessStartInfo("bash", "-c ""cd '" & copy & "' && exec mono URLTools.exe " & arguments & """") With {.UseShellExecute = False}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Return Process.Start(start)
     End Function
@@ -185,10 +187,15 @@ Friend Class Running
         Return New StackTrace().GetFrames().Count(Function(f) f.GetMethod().Name = "RunLoop")
     End Function
 
+    ''' <summary>Waits up to 30 s for the program to end.</summary>
+    Public Function Ends() As Boolean
+        Return UIThread.Join(30000)
+    End Function
+
     ''' <summary>Closes Main as its Close button does and waits for the program to end.</summary>
     Public Sub Close()
         UI(Sub() Forms.Main.Button1.PerformClick())
-        Assert.That(UIThread.Join(30000), "the program did not end: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & f.Visible & ":" & f.Text)))
+        Assert.That(Ends(), "the program did not end: " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & ":" & f.Visible & ":" & f.Text)))
     End Sub
 End Class
 

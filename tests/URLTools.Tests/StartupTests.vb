@@ -23,6 +23,28 @@ Public Class StartupTests
     End Sub
 
     <Test>
+    Public Sub ASavedLanguageLoadsAtTheNextStartAndIsSavedAgain()
+        Dim languages As String = Path.Combine(Harness.Folder, "Languages")
+        File.WriteAllText(Path.Combine(languages, "Testing.xml"), File.ReadAllText(Path.Combine(languages, "English.xml")).Replace(">Service:<", ">Dienst:<"))
+        File.Copy(Path.Combine(languages, "services/English.SURLT"), Path.Combine(languages, "services/Testing.SURLT"), True)
+        File.WriteAllText(Path.Combine(Harness.Folder, "settings.xml"), "<Settings><SURLT.UseSplash>True</SURLT.UseSplash><SURLT.Language>Testing</SURLT.Language></Settings>")
+        Try
+            Dim program As Running = Running.StartToMain(keepSettings:=True)
+            Dim settings As URL_Tools.Settings = program.Forms.Settings
+            Assert.AreEqual(New Object() {"Dienst:", New String() {"English", "Testing"}, "Testing"},
+                            program.UI(Function() New Object() {program.Forms.Main.Label1.Text, settings.LanguageList.Items.Cast(Of String).OrderBy(Function(name) name).ToArray(), settings.LanguageList.SelectedItem}))
+            program.Later(Sub() program.Forms.Main.Button3.PerformClick())
+            program.WaitFor(Function() settings.Visible)
+            program.UI(Sub() settings.Button1.PerformClick())
+            program.Close()
+            StringAssert.Contains("<SURLT.Language>Testing</SURLT.Language>", File.ReadAllText(Path.Combine(Harness.Folder, "settings.xml")))
+        Finally
+            File.Delete(Path.Combine(languages, "Testing.xml"))
+            File.Delete(Path.Combine(languages, "services/Testing.SURLT"))
+        End Try
+    End Sub
+
+    <Test>
     Public Sub ShutdownWipesTheTempFolder()
         Dim temp As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Temp/Quanotro/URL Tools")
         Dim program As Running = Running.StartToMain()
