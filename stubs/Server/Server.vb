@@ -57,7 +57,7 @@ Module Server
                 Dim answer As Reply = Route(address)
                 Console.WriteLine(requestLine & " -> " & answer.Status)
                 Dim head As String = "HTTP/1.1 " & answer.Status & vbCrLf & "Content-Type: " & answer.ContentType & vbCrLf &
-                    "Content-Length: " & answer.Body.Length & vbCrLf & "Connection: close" & vbCrLf &
+                    "Content-Length: " & answer.Body.Length & vbCrLf & "Connection: close" & vbCrLf & "Proxy-Connection: close" & vbCrLf &
                     If(answer.Location Is Nothing, "", "Location: " & answer.Location & vbCrLf) & vbCrLf
                 stream.Write(Encoding.ASCII.GetBytes(head), 0, head.Length)
                 Dim piece As Integer = If(answer.Pause > 0, answer.Body.Length \ 10 + 1, Math.Max(answer.Body.Length, 1))
