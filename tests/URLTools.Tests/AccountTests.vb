@@ -6,8 +6,7 @@ Public Class AccountTests
     <Test>
     Public Sub SavedAccountIsStoredOnClose()
         Dim program As Running = Running.StartToMain()
-        program.Later(Sub() program.Forms.Main.Button3.PerformClick())
-        program.WaitFor(Function() program.Forms.Settings.Visible)
+        program.OpenSettings()
         program.UI(Sub()
                        program.Forms.Settings.CheckBox1.Checked = True
                        program.Forms.Settings.Button1.PerformClick()

@@ -158,6 +158,13 @@ Friend Class Running
         Return program
     End Function
 
+    ''' <summary>Opens Settings over Main with Main's Settings button, as a dialog, and waits until it shows.</summary>
+    Public Function OpenSettings() As URL_Tools.Settings
+        Later(Sub() Forms.Main.Button3.PerformClick())
+        WaitFor(Function() Forms.Settings.Visible)
+        Return Forms.Settings
+    End Function
+
     ''' <summary>
     ''' Waits for a message box, presses the button that gives this answer as a user would, and
     ''' returns its title and text, one a line.

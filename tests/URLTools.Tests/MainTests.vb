@@ -46,8 +46,7 @@ Public Class MainTests
 
     <Test>
     Public Sub SettingsOpenOverMainAndSaveOnClose()
-        Program.Later(Sub() Main.Button3.PerformClick())
-        Program.WaitFor(Function() Program.Forms.Settings.Visible)
+        Program.OpenSettings()
         Program.UI(Sub()
                        Assert.AreSame(Main, Program.Forms.Settings.Owner)
                        Program.Forms.Settings.CheckBox6.Checked = False
@@ -59,9 +58,7 @@ Public Class MainTests
 
     <Test>
     Public Sub SettingsCheckForUpdatesTellsNoneOrShowsTheLink()
-        Dim settings As URL_Tools.Settings = Program.Forms.Settings
-        Program.Later(Sub() Main.Button3.PerformClick())
-        Program.WaitFor(Function() settings.Visible)
+        Dim settings As URL_Tools.Settings = Program.OpenSettings()
         Program.UI(Sub() settings.Button2.PerformClick())
         Program.WaitFor(Function() settings.Button2.Enabled AndAlso settings.Label2.Text = "You have the newest version.")
         File.WriteAllText(Path.Combine(Harness.StubData, "version.txt"), "9.9.9")

@@ -33,8 +33,7 @@ Public Class StartupTests
             Dim settings As URL_Tools.Settings = program.Forms.Settings
             Assert.AreEqual(New Object() {"Dienst:", New String() {"English", "Testing"}, "Testing"},
                             program.UI(Function() New Object() {program.Forms.Main.Label1.Text, settings.LanguageList.Items.Cast(Of String).OrderBy(Function(name) name).ToArray(), settings.LanguageList.SelectedItem}))
-            program.Later(Sub() program.Forms.Main.Button3.PerformClick())
-            program.WaitFor(Function() settings.Visible)
+            program.OpenSettings()
             program.UI(Sub() settings.Button1.PerformClick())
             program.Close()
             StringAssert.Contains("<SURLT.Language>Testing</SURLT.Language>", File.ReadAllText(Path.Combine(Harness.Folder, "settings.xml")))
