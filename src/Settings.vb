@@ -97,7 +97,7 @@ Public Class Settings
     Dim responseStream As IO.StreamReader = Nothing
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        If IsPortable = True Then
+        If Splash.IsPortable = True Then
             System.Diagnostics.Process.Start("http://downloads.example/other/surlt")
         Else
             Me.Close()

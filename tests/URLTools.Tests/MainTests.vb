@@ -57,21 +57,6 @@ Public Class MainTests
     End Sub
 
     <Test>
-    Public Sub SettingsCheckForUpdatesTellsNoneOrShowsTheLink()
-        Dim settings As URL_Tools.Settings = Program.OpenSettings()
-        Program.UI(Sub() settings.Button2.PerformClick())
-        Program.WaitFor(Function() settings.Button2.Enabled AndAlso settings.Label2.Text = "You have the newest version.")
-        File.WriteAllText(Path.Combine(Harness.StubData, "version.txt"), "9.9.9")
-        Try
-            Program.UI(Sub() settings.Button2.PerformClick())
-            Program.WaitFor(Function() settings.Button2.Enabled AndAlso settings.LinkLabel1.Visible AndAlso Not settings.Label2.Visible)
-        Finally
-            File.Delete(Path.Combine(Harness.StubData, "version.txt"))
-        End Try
-        Program.UI(Sub() settings.Button1.PerformClick())
-    End Sub
-
-    <Test>
     Public Sub AboutFadesInOverMainAndItsCloseFadesItOut()
         Program.Later(Sub() Main.Button4.PerformClick())
         Program.WaitFor(Function() Program.Forms.Splash.Visible AndAlso Program.Forms.Splash.Opacity = 1)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The update check at start, the updater, single instance and shutdown, through the program's exe
+''' The update check at start and in Settings, the updater, single instance and shutdown, through the program's exe
 ''' in a copy of its folder, clicked as a user does.
 ''' </summary>
 Public Class UpdateTests
@@ -23,6 +23,26 @@ Public Class UpdateTests
     Public Sub UpdateLinkStartsTheUpdaterWhichInstallsTheUpdate()
         Dim program As Process = Harness.StartExe(Copy, "")
         Harness.Click("A new version is available", 180, 8)
+        UpdaterInstallsTheUpdateAfter(program)
+    End Sub
+
+    <Test>
+    Public Sub SettingsCheckForUpdatesTellsNoneOrShowsTheLink()
+        File.Delete(Version)
+        Dim program As Process = Harness.StartExe(Copy, "")
+        Harness.FindWindow("Choose a service")
+        Harness.Click("Settings", 10, 8)
+        Harness.Click("Check for updates now", 10, 8)
+        Harness.FindWindow("You have the newest version.")
+        File.WriteAllText(Version, "9.9.9")
+        Harness.Click("Check for updates now", 10, 8)
+        ' Settings stays open: its link starts the updater as the splash's does.
+        Harness.Click("A new version is available", 180, 8)
+        UpdaterInstallsTheUpdateAfter(program)
+    End Sub
+
+    ''' <summary>Checks that the program ends and the updater that it started runs Setup with -update.</summary>
+    Sub UpdaterInstallsTheUpdateAfter(ByVal program As Process)
         Assert.IsTrue(program.WaitForExit(30000))
         Dim record As String = Path.Combine(Copy, "setup-ran.txt")
         Dim limit As Date = Date.Now.AddSeconds(60)
