@@ -1,6 +1,6 @@
 ''' <summary>
-''' The update check at start and in Settings, the updater, single instance and shutdown, through the program's exe
-''' in a copy of its folder, clicked as a user does.
+''' The update check at start and in Settings, the updater, single instance and shutdown, through
+''' the program's exe in a copy of its folder, clicked as a user does.
 ''' </summary>
 Public Class UpdateTests
     Dim Copy As String = Path.Combine(Path.GetTempPath(), "urltools-copy")
