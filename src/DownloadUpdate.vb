@@ -57,6 +57,10 @@ Public Class DownloadUpdate
                 StatusText.Text = "Extracting....."
                 Cancel_Button.Enabled = False
                 Steps = 4
+            ElseIf Steps = 2 And Canceled = True Then
+                ' Cancel was pressed before the download started, so no download is begun.
+                StatusText.Text = "Update canceled!"
+                Steps = 10
             ElseIf Steps = 2 Then
                 Timer1.Enabled = False
                 StatusText.Text = "Waiting from server......"
@@ -65,19 +69,21 @@ Public Class DownloadUpdate
                 ' Mono's DownloadFile does not create the folder, which the old copy wiped on exit.
                 My.Computer.FileSystem.CreateDirectory(TempFolder)
                 My.Computer.Network.DownloadFile( _
-                    "http://updates.example/other/surlt/URLdownload.txt", _
+                    "https://updates.example/other/surlt/URLdownload.txt", _
                     TempFolder & "URLdownload.txt", _
                     "", "", _
                     False, 60000, True)
                 URLcommand = My.Computer.FileSystem.ReadAllText(TempFolder & "URLdownload.txt")
+                ' The package is taken only from an https address, as the update site's files are.
+                If New Uri(URLcommand).Scheme <> Uri.UriSchemeHttps Then Throw New Exception("The update address is not https: " & URLcommand)
                 My.Computer.Network.DownloadFile( _
-                    "http://updates.example/other/surlt/version.txt", _
+                    "https://updates.example/other/surlt/version.txt", _
                     TempFolder & "version.txt", _
                     "", "", _
                     False, 60000, True)
                 Label2.Text = My.Computer.FileSystem.ReadAllText(TempFolder & "version.txt")
                 My.Computer.Network.DownloadFile( _
-                    "http://updates.example/other/surlt/URLupdate.txt", _
+                    "https://updates.example/other/surlt/URLupdate.txt", _
                     TempFolder & "URLupdate.txt", _
                     "", "", _
                     False, 60000, True)
@@ -96,6 +102,9 @@ Public Class DownloadUpdate
             StatusText.Text = "Update canceled!"
             Steps = 10
             Timer1.Enabled = True
+        ElseIf e.Error IsNot Nothing Then
+            MsgBox("Oh no! Something wrong and make update failed. :(" + vbNewLine + vbNewLine + "Details : " + e.Error.Message, MsgBoxStyle.Critical, "ERROR")
+            Application.Exit()
         Else
             StatusText.Text = "Download complete."
             Steps = 3
@@ -120,7 +129,11 @@ Public Class DownloadUpdate
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Process.Start(Changelog)
+        ' Only a web address is opened, never another command or program that the text names.
+        Dim address As Uri = Nothing
+        If Uri.TryCreate(Changelog, UriKind.Absolute, address) AndAlso (address.Scheme = Uri.UriSchemeHttp Or address.Scheme = Uri.UriSchemeHttps) Then
+            Process.Start(address.AbsoluteUri)
+        End If
     End Sub
 
 End Class

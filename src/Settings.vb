@@ -167,9 +167,11 @@ Public Class Settings
                     newVersion = True
                 End If
             End If
-            response.Close()
         Catch ex As Exception
             newVersion = False
+        Finally
+            If responseStream IsNot Nothing Then responseStream.Close()
+            If response IsNot Nothing Then response.Close()
         End Try
     End Sub
 

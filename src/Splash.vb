@@ -222,6 +222,7 @@ Public Class Splash
 
                     Dim languages As New IO.StreamReader(TempFolder & "Languages.txt")
                     Dim line = ""
+                    Settings.LanguageList.Items.Clear()
                     Do While Not languages.EndOfStream
                         line = languages.ReadLine()
                         Settings.LanguageList.Items.Add(line)
@@ -656,8 +657,7 @@ Public Class Splash
                     ' Abort fades out and exits, since Main is not shown yet. Ignore moves on to
                     ' 15 with only the strings read before the failure; the rest stay Nothing or
                     ' keep their designer text. Retry leaves the value at 0, so the whole stage
-                    ' runs again, and items already added to Settings.LanguageList are added a
-                    ' second time.
+                    ' runs again, and Settings.LanguageList is filled anew.
                     If msg = MsgBoxResult.Abort Then
                         FadeOut.Enabled = True
                     ElseIf msg = MsgBoxResult.Ignore Then
@@ -936,6 +936,7 @@ Public Class Splash
                     MsgBox("Uh oh! An error occurred while creating settings file. Application can't continue initialization." +
                            vbNewLine + vbNewLine + "Details : " & ex2.Message, MsgBoxStyle.Critical, "ERROR")
                     Application.Exit()
+                    Exit Sub
                 End Try
             End If
             Try
@@ -1024,10 +1025,11 @@ Public Class Splash
                     newversion = True
                 End If
             End If
-            response.Close()
         Catch ex As Exception
             ' Any network or read failure means no update is offered.
             newversion = False
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
     End Sub
 

@@ -1,6 +1,8 @@
 ' Stand-in for the online shortening services (is.gd, bit.ly, tr.im) and for the maker's update
 ' site, which can't be reached here. It is an HTTP proxy on 127.0.0.1 that the program reaches
-' through http_proxy, and it answers by path on any host.
+' through http_proxy, and it answers by path on any host. An https address comes through a CONNECT
+' tunnel, answered in TLS with a certificate for updates.example that it makes at its first start
+' (with openssl) and puts among the certificates that Mono trusts for this user.
 ' Usage: StubServer.exe <port> <data folder>
 ' The data folder holds what a run may set: version.txt (the version the update site offers) and
 ' maintenance (while that file exists, every service API answers 503 with an HTML page) and slow
@@ -28,8 +30,21 @@ Module Server
         Public Pause As Integer
     End Class
 
+    ''' <summary>The stand-in's certificate for the update site's https addresses.</summary>
+    Dim Certificate As System.Security.Cryptography.X509Certificates.X509Certificate2
+
     Sub Main(ByVal args() As String)
         DataFolder = args(1)
+        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        If Not File.Exists(Path.Combine(folder, "stand-in.pfx")) Then
+            ' Made once, for the update site's name, and added to the certificates that Mono trusts
+            ' for this user, as a real site's certificate is trusted.
+            Process.Start(New ProcessStartInfo("bash", "-c ""(openssl req -x509 -newkey rsa:2048 -nodes -days 3650 " &
+                "-subj /CN=updates.example -addext subjectAltName=DNS:updates.example -keyout stand-in.key -out stand-in.pem && " &
+                "openssl pkcs12 -export -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1 -passout pass: -inkey stand-in.key -in stand-in.pem -out stand-in.pfx && " &
+                "mkdir -p ~/.config/.mono/new-certs/Trust && cp stand-in.pem ~/.config/.mono/new-certs/Trust/$(openssl x509 -hash -noout -in stand-in.pem).0) >&2""") With {.WorkingDirectory = folder, .UseShellExecute = False}).WaitForExit()
+        End If
+        Certificate = New System.Security.Cryptography.X509Certificates.X509Certificate2(Path.Combine(folder, "stand-in.pfx"), "")
         Dim listener As New TcpListener(IPAddress.Loopback, CInt(args(0)))
         listener.Start()
         Console.WriteLine("Listening on 127.0.0.1:" & args(0))
@@ -42,18 +57,23 @@ Module Server
     Sub Serve(ByVal state As Object)
         Using client As TcpClient = CType(state, TcpClient)
             Try
-                Dim stream As NetworkStream = client.GetStream()
-                Dim reader As New StreamReader(stream, Encoding.ASCII)
-                Dim requestLine As String = reader.ReadLine()
+                Dim stream As Stream = client.GetStream()
                 Dim host As String = ""
-                Dim header As String = reader.ReadLine()
-                Do While Not String.IsNullOrEmpty(header)
-                    If header.StartsWith("Host:", StringComparison.OrdinalIgnoreCase) Then host = header.Substring(5).Trim()
-                    header = reader.ReadLine()
-                Loop
+                Dim requestLine As String = ReadHead(stream, host)
+                Dim scheme As String = "http://"
+                If requestLine.StartsWith("CONNECT ") Then
+                    ' An https address: the tunnel is answered here, in TLS with the stand-in's own
+                    ' certificate, and the request is read inside it.
+                    stream.Write(Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf), 0, 39)
+                    Dim tls As New Security.SslStream(stream)
+                    tls.AuthenticateAsServer(Certificate)
+                    stream = tls
+                    requestLine = ReadHead(stream, host)
+                    scheme = "https://"
+                End If
                 ' Through a proxy the target is the whole address; asked directly, only the path.
                 Dim target As String = requestLine.Split(" "c)(1)
-                Dim address As New Uri(If(target.StartsWith("/"), "http://" & host & target, target))
+                Dim address As New Uri(If(target.StartsWith("/"), scheme & host & target, target))
                 Dim answer As Reply = Route(address)
                 Console.WriteLine(requestLine & " -> " & answer.Status)
                 Dim head As String = "HTTP/1.1 " & answer.Status & vbCrLf & "Content-Type: " & answer.ContentType & vbCrLf &
@@ -70,6 +90,18 @@ Module Server
             End Try
         End Using
     End Sub
+
+    ''' <summary>Reads a request's first line and headers, and the host that they name.</summary>
+    Function ReadHead(ByVal stream As Stream, ByRef host As String) As String
+        Dim reader As New StreamReader(stream, Encoding.ASCII)
+        Dim requestLine As String = reader.ReadLine()
+        Dim header As String = reader.ReadLine()
+        Do While Not String.IsNullOrEmpty(header)
+            If header.StartsWith("Host:", StringComparison.OrdinalIgnoreCase) Then host = header.Substring(5).Trim()
+            header = reader.ReadLine()
+        Loop
+        Return requestLine
+    End Function
 
     Function Answer(ByVal text As String, Optional ByVal contentType As String = "application/json",
                     Optional ByVal status As String = "200 OK") As Reply
@@ -94,7 +126,7 @@ Module Server
                 Dim versionFile As String = Path.Combine(DataFolder, "version.txt")
                 Return Answer(If(File.Exists(versionFile), File.ReadAllText(versionFile), "6.1.57"), "text/plain")
             Case "/other/surlt/URLdownload.txt"
-                Return Answer("http://updates.example/other/surlt/update.zip", "text/plain")
+                Return Answer("https://updates.example/other/surlt/update.zip", "text/plain")
             Case "/other/surlt/URLupdate.txt"
                 Return Answer("http://quanotro.example/other/surlt/releasenotes.html", "text/plain")
             Case "/other/surlt/update.zip"
