@@ -38,9 +38,10 @@ Module Server
         Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
         If Not File.Exists(Path.Combine(folder, "stand-in.pfx")) Then
             ' Made once, for the update site's name, and added to the certificates that Mono trusts
-            ' for this user, as a real site's certificate is trusted.
+            ' for this user, as a real site's certificate is trusted. Mono files them by a hash of
+            ' the subject, so the time of making in it gives each copy's certificate a file of its own.
             Process.Start(New ProcessStartInfo("bash", "-c ""(openssl req -x509 -newkey rsa:2048 -nodes -days 3650 " &
-                "-subj /CN=updates.example -addext subjectAltName=DNS:updates.example -keyout stand-in.key -out stand-in.pem && " &
+                "-subj /CN=updates.example/OU=stand-in-$(date +%s%N) -addext subjectAltName=DNS:updates.example -keyout stand-in.key -out stand-in.pem && " &
                 "openssl pkcs12 -export -keypbe PBE-SHA1-3DES -certpbe PBE-SHA1-3DES -macalg sha1 -passout pass: -inkey stand-in.key -in stand-in.pem -out stand-in.pfx && " &
                 "mkdir -p ~/.config/.mono/new-certs/Trust && cp stand-in.pem ~/.config/.mono/new-certs/Trust/$(openssl x509 -hash -noout -in stand-in.pem).0) >&2""") With {.WorkingDirectory = folder, .UseShellExecute = False}).WaitForExit()
         End If
@@ -64,7 +65,8 @@ Module Server
                 If requestLine.StartsWith("CONNECT ") Then
                     ' An https address: the tunnel is answered here, in TLS with the stand-in's own
                     ' certificate, and the request is read inside it.
-                    stream.Write(Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf), 0, 39)
+                    Dim established As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
+                    stream.Write(established, 0, established.Length)
                     Dim tls As New Security.SslStream(stream)
                     tls.AuthenticateAsServer(Certificate)
                     stream = tls
