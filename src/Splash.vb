@@ -67,7 +67,7 @@ Public Class Splash
     ''' 100 hand-off to Main. Each tick runs one stage and sets the next value at its end. With no
     ''' pauses that is nine ticks, about 0.86 s.
     ''' </summary>
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Progress.Tick
+    Private Sub Progress_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Progress.Tick
         Try
             ' Hand-off: Main is shown and this form becomes the About window, hidden at opacity 0
             ' until it is shown again.
@@ -742,7 +742,7 @@ Public Class Splash
     End Sub
 
     ''' <summary>
-    ''' The updater itself is started at the end of the fade-out, in Timer5_Tick.
+    ''' The updater itself is started at the end of the fade-out, in FadeOut_Tick.
     ''' </summary>
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         StatusText.Text = RunUpdater
@@ -750,7 +750,7 @@ Public Class Splash
         FadeOut.Enabled = True
     End Sub
 
-    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerUpdate1.Tick
+    Private Sub TimerUpdate1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerUpdate1.Tick
         ' Slides the update link and the ignore link up 2 pixels per tick. They rest at Y 360,
         ' below the 350-pixel client area, so they start out of sight. From 360 the loop stops at
         ' 324 after 18 ticks, inside the form.
@@ -762,7 +762,7 @@ Public Class Splash
         End If
     End Sub
 
-    Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FadeIn.Tick
+    Private Sub FadeIn_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FadeIn.Tick
         ' Raises opacity by 0.1 per tick; the timer stops only once Opacity compares equal to 1.
         If Opacity = 1 Then
             FadeIn.Enabled = False
@@ -791,7 +791,7 @@ Public Class Splash
         End If
     End Sub
 
-    Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FadeOut.Tick
+    Private Sub FadeOut_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FadeOut.Tick
         ' Lowers opacity by 0.1 per tick, after a first tick delayed by the designer's 500 ms. At
         ' 0 the About window only hides; at startup the app exits, first launching the updater
         ' when UpdateMode is set.
