@@ -24,7 +24,7 @@ Public Class DownloadUpdate
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Try
             Canceled = True
             WC.CancelAsync()
@@ -113,12 +113,12 @@ Public Class DownloadUpdate
     End Sub
 
     Private Sub RunUpdate()
-        Dim PreTIND As New ProcessStartInfo()
-        With PreTIND
+        Dim SetupStartInfo As New ProcessStartInfo()
+        With SetupStartInfo
             .Arguments = "-update"
             .FileName = Application.StartupPath + "/Setup.exe"
         End With
-        Dim Setup = Process.Start(PreTIND)
+        Dim Setup = Process.Start(SetupStartInfo)
         Setup.WaitForInputIdle()
         Setup.WaitForExit()
         StatusText.Text = "Update completed successfully!"
