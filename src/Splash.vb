@@ -151,8 +151,7 @@ Public Class Splash
                 StatusText.Text = CheckFile
                 ' Reading the library only proves that it exists and can be read; the content is
                 ' discarded. A missing file throws, and the outer handler closes the app.
-                Dim tmp As String = My.Computer.FileSystem.ReadAllText(Application.StartupPath & "\Newtonsoft.Json.dll")
-                tmp = Nothing
+                My.Computer.FileSystem.ReadAllText(Application.StartupPath & "\Newtonsoft.Json.dll")
                 ProgressBar1.Value = 70
 
             ElseIf ProgressBar1.Value = 50 Then
@@ -766,11 +765,9 @@ Public Class Splash
         ' Raises opacity by 0.1 per tick; the timer stops only once Opacity compares equal to 1.
         If Opacity = 1 Then
             FadeIn.Enabled = False
-            Dim datenow As New Date
-            datenow = Date.Now
             ' On 1 April the three windows turn red and right-to-left, and Main's AprilMopTimer
             ' starts.
-            If datenow.Day = 1 And Date.Now.Month = 4 Then
+            If Date.Now.Day = 1 And Date.Now.Month = 4 Then
                 Me.BackColor = Color.Red
                 Main.BackColor = Color.Red
                 Settings.BackColor = Color.Red
